@@ -1,0 +1,4 @@
+Public Class Class1
+
+
+End Class
