@@ -7,6 +7,10 @@ Imports Newtonsoft.Json
 Module LocalHttpServer
     Private server As HttpListener
     Public URLs As String
+    ' The Settings tab's "allow commands" boxes, handed on by Startpage; a command whose box is unchecked is a plain path.
+    Public AllowShutdown As Boolean = True
+    Public AllowReboot As Boolean = True
+    Public AllowInfo As Boolean = True
 
     Sub Main()
         EnsureDirectories()
@@ -65,7 +69,7 @@ Module LocalHttpServer
 
                 Console.WriteLine($"Server läuft auf {httpsUrl}")
                 Console.WriteLine($"Serving Directory: {appPath}")
-            Catch ex As HttpListenerException
+            Catch ex As Exception When TypeOf ex Is HttpListenerException OrElse TypeOf ex Is Sockets.SocketException
                 Console.WriteLine($"[WARNUNG] Port {httpsPort} belegt. Versuche Port {httpsPort + 1}.")
                 httpsPort += 1
                 server = New HttpListener()
@@ -84,11 +88,11 @@ Module LocalHttpServer
 
                 Dim filePath As String = If(request.Url.LocalPath = "/", "index.html", request.Url.LocalPath.TrimStart("/"c))
 
-                If filePath.Equals("server-info", StringComparison.OrdinalIgnoreCase) Then
+                If AllowInfo AndAlso filePath.Equals("server-info", StringComparison.OrdinalIgnoreCase) Then
                     SendServerInfo(response)
-                ElseIf filePath.Equals("server-off", StringComparison.OrdinalIgnoreCase) Then
+                ElseIf AllowShutdown AndAlso filePath.Equals("server-off", StringComparison.OrdinalIgnoreCase) Then
                     SendServerOFF(response)
-                ElseIf filePath.Equals("server-reboot", StringComparison.OrdinalIgnoreCase) Then
+                ElseIf AllowReboot AndAlso filePath.Equals("server-reboot", StringComparison.OrdinalIgnoreCase) Then
                     SendServerReboot(response)
                 ElseIf IsForbiddenPath(filePath) Then
                     SendErrorPage(response, 403, "Zugriff verweigert", $"Der Zugriff auf '{filePath}' ist nicht erlaubt.")

@@ -77,4 +77,14 @@ Public Class Startpage
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Sub CommandBox_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Shutdown.CheckedChanged, CheckBox_Reboot.CheckedChanged, CheckBox_Info.CheckedChanged
+        Try
+            ' The server runs on its own thread, where this window's boxes can't be read: hand their state on.
+            LocalHttpServer.AllowShutdown = CheckBox_Shutdown.Checked
+            LocalHttpServer.AllowReboot = CheckBox_Reboot.Checked
+            LocalHttpServer.AllowInfo = CheckBox_Info.Checked
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class
