@@ -80,9 +80,11 @@ Module LocalHttpServer
     End Sub
 
     Public Sub ProcessRequests(appPath As String)
+        ' A restart puts a new listener into server while this loop ends: stop only the one it serves.
+        Dim listener As HttpListener = server
         Try
             While True
-                Dim context = server.GetContext()
+                Dim context = listener.GetContext()
                 Dim request = context.Request
                 Dim response = context.Response
 
@@ -117,9 +119,9 @@ Module LocalHttpServer
         Catch ex As Exception
             Console.WriteLine($"[FEHLER] {ex.Message}")
         Finally
-            If server IsNot Nothing AndAlso server.IsListening Then
-                server.Stop()
-                server.Close()
+            If listener IsNot Nothing AndAlso listener.IsListening Then
+                listener.Stop()
+                listener.Close()
             End If
         End Try
     End Sub

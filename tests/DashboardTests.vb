@@ -1,0 +1,114 @@
+''' <summary>
+''' Holds the first free port from 8080 on, as another program would, for as long as the tests run, then
+''' shows a Startpage and waits until its own timers reach stage three.
+''' </summary>
+Public Class DashboardFixture
+    Implements IDisposable
+
+    Public ReadOnly HeldPort As Integer = 8080
+    Public Form As Startpage
+    Private ReadOnly held As TcpListener
+
+    Public Sub New()
+        Do
+            Try
+                held = New TcpListener(IPAddress.Loopback, HeldPort)
+                held.Start()
+                Exit Do
+            Catch ex As SocketException
+                HeldPort += 1
+            End Try
+        Loop
+        Dim ui As New Thread(Sub()
+                                 Form = New Startpage()
+                                 Application.Run(Form)
+                             End Sub)
+        ui.IsBackground = True
+        ui.Start()
+        WaitForStageThree()
+    End Sub
+
+    Public Function Read(Of T)(value As Func(Of T)) As T
+        Return CType(Form.Invoke(value), T)
+    End Function
+
+    Public Sub WaitForStageThree()
+        WaitUntil(Function() Form IsNot Nothing AndAlso Form.IsHandleCreated AndAlso
+                      Read(Function() Form.RestartButton.Enabled) AndAlso GetPage(LocalHttpServer.URLs).Status = 200)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Invoke(Sub() Form.Close())
+        held.Stop()
+    End Sub
+End Class
+
+Public Class DashboardTests
+    Implements IClassFixture(Of DashboardFixture)
+
+    Private ReadOnly dashboard As DashboardFixture
+
+    Public Sub New(dashboard As DashboardFixture)
+        Me.dashboard = dashboard
+    End Sub
+
+    <Fact>
+    Public Sub StartReachesStageThreeAndServes()
+        Dim form = dashboard.Form
+        Assert.Equal("Status: Alle Dienste sind im Betrieb.", dashboard.Read(Function() form.Label1.Text))
+        Assert.Equal("URL: " & LocalHttpServer.URLs, dashboard.Read(Function() form.Server_URL_Link.Text))
+        Assert.True(dashboard.Read(Function() form.RestartButton.Enabled AndAlso form.RootPathButton.Enabled))
+        Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+    End Sub
+
+    <Fact>
+    Public Sub BusyPortLeadsToTheNextOne()
+        Assert.Equal($"http://localhost:{dashboard.HeldPort + 1}/", LocalHttpServer.URLs)
+        Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+    End Sub
+
+    <Fact>
+    Public Sub RootGivesIndexHtmlWithItsMimeType()
+        Dim index = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW", "HTML", "index.html"))
+        Dim page = GetPage(LocalHttpServer.URLs)
+        Assert.Equal("text/html", page.Type)
+        Assert.Equal(index, page.Body)
+    End Sub
+
+    <Fact>
+    Public Sub MissingFileGives404AndGuardedPathsGive403()
+        Assert.Equal(404, GetPage(LocalHttpServer.URLs & "missing.html").Status)
+        For Each guarded In {"admin", "config/app.ini", "cgi-bin/run"}
+            Assert.Equal(403, GetPage(LocalHttpServer.URLs & guarded).Status)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ServerInfoGivesItsJson()
+        Dim info = GetJson(LocalHttpServer.URLs & "server-info")
+        Assert.Equal(GetType(Startpage).Assembly.GetName().Version.ToString(), info("Version").ToString())
+        Assert.Contains("Static File Serving", info("Features").ToObject(Of String()))
+        Assert.Contains("HTTP:TRUE", info("Status").ToObject(Of String()))
+    End Sub
+
+    <Fact>
+    Public Sub UncheckedBoxRefusesItsCommand()
+        Dim box = dashboard.Form.CheckBox_Info
+        dashboard.Form.Invoke(Sub() box.Checked = False)
+        Try
+            Assert.Equal(404, GetPage(LocalHttpServer.URLs & "server-info").Status)
+        Finally
+            dashboard.Form.Invoke(Sub() box.Checked = True)
+        End Try
+        GetJson(LocalHttpServer.URLs & "server-info")
+    End Sub
+
+    <Fact>
+    Public Sub NeustartStopsTheRunningServerAndServesAgain()
+        Dim before = LocalHttpServer.URLs
+        dashboard.Form.Invoke(Sub() dashboard.Form.RestartButton.PerformClick())
+        dashboard.WaitForStageThree()
+        ' The same port again: the stopped server has let it go.
+        Assert.Equal(before, LocalHttpServer.URLs)
+    End Sub
+End Class
