@@ -32,12 +32,12 @@ Module LocalHttpServer
 
     Public Sub EnsureDirectories()
         Try
-            MkDir("WWW")
+            MkDir(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW"))
         Catch ex As Exception
         End Try
 
         Try
-            MkDir("WWW/HTML")
+            MkDir(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW", "HTML"))
         Catch ex As Exception
         End Try
     End Sub
@@ -88,33 +88,40 @@ Module LocalHttpServer
                 Dim request = context.Request
                 Dim response = context.Response
 
-                Dim filePath As String = If(request.Url.LocalPath = "/", "index.html", request.Url.LocalPath.TrimStart("/"c))
+                ' A failed request, e.g. a client that leaves mid-answer, ends only itself.
+                Try
+                    Dim filePath As String = If(request.Url.LocalPath = "/", "index.html", request.Url.LocalPath.TrimStart("/"c))
 
-                If AllowInfo AndAlso filePath.Equals("server-info", StringComparison.OrdinalIgnoreCase) Then
-                    SendServerInfo(response)
-                ElseIf AllowShutdown AndAlso filePath.Equals("server-off", StringComparison.OrdinalIgnoreCase) Then
-                    SendServerOFF(response)
-                ElseIf AllowReboot AndAlso filePath.Equals("server-reboot", StringComparison.OrdinalIgnoreCase) Then
-                    SendServerReboot(response)
-                ElseIf IsForbiddenPath(filePath) Then
-                    SendErrorPage(response, 403, "Zugriff verweigert", $"Der Zugriff auf '{filePath}' ist nicht erlaubt.")
-                Else
-                    Dim fullPath As String = Path.Combine(appPath, filePath)
-                    If File.Exists(fullPath) Then
-                        Try
-                            Dim content As Byte() = File.ReadAllBytes(fullPath)
-                            response.ContentType = GetMimeType(fullPath)
-                            response.ContentLength64 = content.Length
-                            response.OutputStream.Write(content, 0, content.Length)
-                        Catch ex As Exception
-                            SendErrorPage(response, 500, "Interner Serverfehler", $"Fehler beim Laden der Datei '{filePath}': {ex.Message}")
-                        End Try
+                    If AllowInfo AndAlso filePath.Equals("server-info", StringComparison.OrdinalIgnoreCase) Then
+                        SendServerInfo(response)
+                    ElseIf AllowShutdown AndAlso filePath.Equals("server-off", StringComparison.OrdinalIgnoreCase) Then
+                        SendServerOFF(response)
+                    ElseIf AllowReboot AndAlso filePath.Equals("server-reboot", StringComparison.OrdinalIgnoreCase) Then
+                        SendServerReboot(response)
+                    ElseIf IsForbiddenPath(filePath) Then
+                        SendErrorPage(response, 403, "Zugriff verweigert", $"Der Zugriff auf '{filePath}' ist nicht erlaubt.")
                     Else
-                        SendErrorPage(response, 404, "Datei nicht gefunden", $"Die angeforderte Datei '{filePath}' wurde nicht gefunden.")
+                        ' Only files inside appPath are served; a rooted or climbing path is not found.
+                        Dim fullPath As String = Path.GetFullPath(Path.Combine(appPath, filePath))
+                        If fullPath.StartsWith(Path.GetFullPath(appPath) & Path.DirectorySeparatorChar, StringComparison.Ordinal) AndAlso File.Exists(fullPath) Then
+                            Try
+                                Dim content As Byte() = File.ReadAllBytes(fullPath)
+                                response.ContentType = GetMimeType(fullPath)
+                                response.ContentLength64 = content.Length
+                                response.OutputStream.Write(content, 0, content.Length)
+                            Catch ex As Exception
+                                SendErrorPage(response, 500, "Interner Serverfehler", $"Fehler beim Laden der Datei '{filePath}': {ex.Message}")
+                            End Try
+                        Else
+                            SendErrorPage(response, 404, "Datei nicht gefunden", $"Die angeforderte Datei '{filePath}' wurde nicht gefunden.")
+                        End If
                     End If
-                End If
 
-                response.Close()
+                    response.Close()
+                Catch ex As Exception
+                    Console.WriteLine($"[FEHLER] {ex.Message}")
+                    response.Abort()
+                End Try
             End While
         Catch ex As Exception
             Console.WriteLine($"[FEHLER] {ex.Message}")
@@ -190,7 +197,7 @@ Module LocalHttpServer
 
         ' Startet eine neue Instanz und beendet die aktuelle Anwendung
         Try
-            Process.Start("Server.exe")
+            Process.Start(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Server.exe"))
             My.Settings.Save()
             Application.Exit()
         Catch ex As Exception

@@ -84,6 +84,24 @@ Public Class DashboardTests
     End Sub
 
     <Fact>
+    Public Sub ClientLeavingMidFileLeavesTheServerServing()
+        Dim big = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW", "HTML", "big.bin")
+        File.WriteAllBytes(big, New Byte(50000000) {})
+        Try
+            Using client As New TcpClient("localhost", New Uri(LocalHttpServer.URLs).Port)
+                Dim request = System.Text.Encoding.ASCII.GetBytes("GET /big.bin HTTP/1.1" & vbCrLf & "Host: localhost" & vbCrLf & vbCrLf)
+                client.GetStream().Write(request, 0, request.Length)
+                client.GetStream().Read(New Byte(99) {}, 0, 100)
+                ' Leave at once, before the server has written the file.
+                client.LingerState = New LingerOption(True, 0)
+            End Using
+            Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+        Finally
+            File.Delete(big)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ServerInfoGivesItsJson()
         Dim info = GetJson(LocalHttpServer.URLs & "server-info")
         Assert.Equal(GetType(Startpage).Assembly.GetName().Version.ToString(), info("Version").ToString())
