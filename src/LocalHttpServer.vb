@@ -82,6 +82,8 @@ Module LocalHttpServer
     Public Sub ProcessRequests(appPath As String)
         ' A restart puts a new listener into server while this loop ends: stop only the one it serves.
         Dim listener As HttpListener = server
+        ' Only files under root are served; a rooted or climbing path is not found.
+        Dim root As String = Path.GetFullPath(appPath) & Path.DirectorySeparatorChar
         Try
             While True
                 Dim context = listener.GetContext()
@@ -101,9 +103,8 @@ Module LocalHttpServer
                     ElseIf IsForbiddenPath(filePath) Then
                         SendErrorPage(response, 403, "Zugriff verweigert", $"Der Zugriff auf '{filePath}' ist nicht erlaubt.")
                     Else
-                        ' Only files inside appPath are served; a rooted or climbing path is not found.
                         Dim fullPath As String = Path.GetFullPath(Path.Combine(appPath, filePath))
-                        If fullPath.StartsWith(Path.GetFullPath(appPath) & Path.DirectorySeparatorChar, StringComparison.Ordinal) AndAlso File.Exists(fullPath) Then
+                        If fullPath.StartsWith(root, StringComparison.Ordinal) AndAlso File.Exists(fullPath) Then
                             Try
                                 Dim content As Byte() = File.ReadAllBytes(fullPath)
                                 response.ContentType = GetMimeType(fullPath)
