@@ -52,26 +52,24 @@ Module LocalHttpServer
         server = New HttpListener()
 
         ' Versuche, Ports dynamisch zuzuweisen
-        Dim httpPort As Integer = 80
-        Dim httpsPort As Integer = 8080
+        Dim httpPort As Integer = 8080
         Dim serverStarted As Boolean = False
 
         While Not serverStarted
             Try
                 Dim httpUrl As String = $"http://localhost:{httpPort}/"
-                Dim httpsUrl As String = $"http://localhost:{httpsPort}/"
 
-                URLs = httpsUrl
-                server.Prefixes.Add(httpsUrl)
+                URLs = httpUrl
+                server.Prefixes.Add(httpUrl)
 
                 server.Start()
                 serverStarted = True
 
-                Console.WriteLine($"Server läuft auf {httpsUrl}")
+                Console.WriteLine($"Server läuft auf {httpUrl}")
                 Console.WriteLine($"Serving Directory: {appPath}")
             Catch ex As Exception When TypeOf ex Is HttpListenerException OrElse TypeOf ex Is Sockets.SocketException
-                Console.WriteLine($"[WARNUNG] Port {httpsPort} belegt. Versuche Port {httpsPort + 1}.")
-                httpsPort += 1
+                Console.WriteLine($"[WARNUNG] Port {httpPort} belegt. Versuche Port {httpPort + 1}.")
+                httpPort += 1
                 server = New HttpListener()
             End Try
         End While
