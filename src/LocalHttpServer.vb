@@ -6,7 +6,7 @@ Imports Newtonsoft.Json
 
 Module LocalHttpServer
     Private server As HttpListener
-    Public URLs As String
+    Public URL As String
     ' The Settings tab's "allow commands" boxes, handed on by Startpage; a command whose box is unchecked is a plain path.
     Public AllowShutdown As Boolean = True
     Public AllowReboot As Boolean = True
@@ -59,7 +59,7 @@ Module LocalHttpServer
             Try
                 Dim httpUrl As String = $"http://localhost:{httpPort}/"
 
-                URLs = httpUrl
+                URL = httpUrl
                 server.Prefixes.Add(httpUrl)
 
                 server.Start()

@@ -47,7 +47,7 @@ Public Class Startpage
         Try
             StageThreeTimer.Stop()
             Label1.Text = "Status: Alle Dienste sind im Betrieb."
-            Server_URL_Link.Text = "URL: " & LocalHttpServer.URLs
+            Server_URL_Link.Text = "URL: " & LocalHttpServer.URL
             StatusPanel.ShadowColor = Color.DarkGreen
             RestartButton.Enabled = True
             RootPathButton.Enabled = True
@@ -57,7 +57,7 @@ Public Class Startpage
 
     Private Sub Server_URL_Link_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles Server_URL_Link.LinkClicked
         Try
-            Process.Start(LocalHttpServer.URLs)
+            Process.Start(LocalHttpServer.URL)
         Catch ex As Exception
         End Try
     End Sub

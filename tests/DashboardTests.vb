@@ -34,7 +34,7 @@ Public Class DashboardFixture
 
     Public Sub WaitForStageThree()
         WaitUntil(Function() Form IsNot Nothing AndAlso Form.IsHandleCreated AndAlso
-                      Read(Function() Form.RestartButton.Enabled) AndAlso GetPage(LocalHttpServer.URLs).Status = 200)
+                      Read(Function() Form.RestartButton.Enabled) AndAlso GetPage(LocalHttpServer.URL).Status = 200)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -56,30 +56,30 @@ Public Class DashboardTests
     Public Sub StartReachesStageThreeAndServes()
         Dim form = dashboard.Form
         Assert.Equal("Status: Alle Dienste sind im Betrieb.", dashboard.Read(Function() form.Label1.Text))
-        Assert.Equal("URL: " & LocalHttpServer.URLs, dashboard.Read(Function() form.Server_URL_Link.Text))
+        Assert.Equal("URL: " & LocalHttpServer.URL, dashboard.Read(Function() form.Server_URL_Link.Text))
         Assert.True(dashboard.Read(Function() form.RestartButton.Enabled AndAlso form.RootPathButton.Enabled))
-        Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+        Assert.Equal(200, GetPage(LocalHttpServer.URL).Status)
     End Sub
 
     <Fact>
     Public Sub BusyPortLeadsToTheNextOne()
-        Assert.Equal($"http://localhost:{dashboard.HeldPort + 1}/", LocalHttpServer.URLs)
-        Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+        Assert.Equal($"http://localhost:{dashboard.HeldPort + 1}/", LocalHttpServer.URL)
+        Assert.Equal(200, GetPage(LocalHttpServer.URL).Status)
     End Sub
 
     <Fact>
     Public Sub RootGivesIndexHtmlWithItsMimeType()
         Dim index = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW", "HTML", "index.html"))
-        Dim page = GetPage(LocalHttpServer.URLs)
+        Dim page = GetPage(LocalHttpServer.URL)
         Assert.Equal("text/html", page.Type)
         Assert.Equal(index, page.Body)
     End Sub
 
     <Fact>
     Public Sub MissingFileGives404AndGuardedPathsGive403()
-        Assert.Equal(404, GetPage(LocalHttpServer.URLs & "missing.html").Status)
+        Assert.Equal(404, GetPage(LocalHttpServer.URL & "missing.html").Status)
         For Each guarded In {"admin", "config/app.ini", "cgi-bin/run"}
-            Assert.Equal(403, GetPage(LocalHttpServer.URLs & guarded).Status)
+            Assert.Equal(403, GetPage(LocalHttpServer.URL & guarded).Status)
         Next
     End Sub
 
@@ -88,14 +88,14 @@ Public Class DashboardTests
         Dim big = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WWW", "HTML", "big.bin")
         File.WriteAllBytes(big, New Byte(50000000) {})
         Try
-            Using client As New TcpClient("localhost", New Uri(LocalHttpServer.URLs).Port)
+            Using client As New TcpClient("localhost", New Uri(LocalHttpServer.URL).Port)
                 Dim request = System.Text.Encoding.ASCII.GetBytes("GET /big.bin HTTP/1.1" & vbCrLf & "Host: localhost" & vbCrLf & vbCrLf)
                 client.GetStream().Write(request, 0, request.Length)
                 client.GetStream().Read(New Byte(99) {}, 0, 100)
                 ' Leave at once, before the server has written the file.
                 client.LingerState = New LingerOption(True, 0)
             End Using
-            Assert.Equal(200, GetPage(LocalHttpServer.URLs).Status)
+            Assert.Equal(200, GetPage(LocalHttpServer.URL).Status)
         Finally
             File.Delete(big)
         End Try
@@ -103,7 +103,7 @@ Public Class DashboardTests
 
     <Fact>
     Public Sub ServerInfoGivesItsJson()
-        Dim info = GetJson(LocalHttpServer.URLs & "server-info")
+        Dim info = GetJson(LocalHttpServer.URL & "server-info")
         Assert.Equal(GetType(Startpage).Assembly.GetName().Version.ToString(), info("Version").ToString())
         Assert.Contains("Static File Serving", info("Features").ToObject(Of String()))
         Assert.Contains("HTTP:TRUE", info("Status").ToObject(Of String()))
@@ -114,19 +114,19 @@ Public Class DashboardTests
         Dim box = dashboard.Form.CheckBox_Info
         dashboard.Form.Invoke(Sub() box.Checked = False)
         Try
-            Assert.Equal(404, GetPage(LocalHttpServer.URLs & "server-info").Status)
+            Assert.Equal(404, GetPage(LocalHttpServer.URL & "server-info").Status)
         Finally
             dashboard.Form.Invoke(Sub() box.Checked = True)
         End Try
-        GetJson(LocalHttpServer.URLs & "server-info")
+        GetJson(LocalHttpServer.URL & "server-info")
     End Sub
 
     <Fact>
     Public Sub NeustartStopsTheRunningServerAndServesAgain()
-        Dim before = LocalHttpServer.URLs
+        Dim before = LocalHttpServer.URL
         dashboard.Form.Invoke(Sub() dashboard.Form.RestartButton.PerformClick())
         dashboard.WaitForStageThree()
         ' The same port again: the stopped server has let it go.
-        Assert.Equal(before, LocalHttpServer.URLs)
+        Assert.Equal(before, LocalHttpServer.URL)
     End Sub
 End Class
