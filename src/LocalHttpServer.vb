@@ -140,7 +140,7 @@ Module LocalHttpServer
             .ServerName = "Custom HTTP Server",
             .Version = My.Application.Info.Version.ToString(),
             .Framework = ".NET Framework 4.8.1",
-            .Copyright = My.Application.Info.Copyright.ToString(),
+            .Copyright = My.Application.Info.Copyright,
             .RunningOn = Environment.OSVersion.ToString(),
             .Features = {"Static File Serving", "Error Pages", "Dynamic Routes"},
             .Status = {"Server-Status", "HTTP:TRUE", "HTTPS:FALSE"}
